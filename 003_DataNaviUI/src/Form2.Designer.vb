@@ -43,6 +43,7 @@ Partial Class Form2
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Dim configurationAppSettings As System.Configuration.AppSettingsReader = New System.Configuration.AppSettingsReader
         Me.btnFirst = New System.Windows.Forms.Button()
         Me.btnPrevi = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel
@@ -245,11 +246,7 @@ Partial Class Form2
         '
         'OdbcConnection1
         '
-        Me.OdbcConnection1.ConnectionString = "PageTimeout=5;MaxScanRows=8;DefaultDir=D:\WorkFiles\原稿\LorbeTro\Chapter05\S" & _
-        "ample\Data;FILEDSN=D:\WorkFiles\原稿\LorbeTro\Chapter05\Sample\Data\DataSource." & _
-        "dsn;DriverId=25;DBQ=D:\WorkFiles\原稿\LorbeTro\Chapter05\Sample\Data\Sample.md" & _
-        "b;UserCommitSync=Yes;FIL=MS Access;UID=admin;Driver={Microsoft Access Driver (*.md" & _
-        "b)};MaxBufferSize=2048;Threads=3;SafeTransactions=0"
+        Me.OdbcConnection1.ConnectionString = CType(configurationAppSettings.GetValue("OdbcConnection1.ConnectionString", GetType(System.String)), String)
         '
         'OdbcInsertCommand1
         '

@@ -45,6 +45,7 @@ Partial Class Form3
     Friend WithEvents DataSet1 As DataSet1
     Friend WithEvents DataGrid2 As System.Windows.Forms.DataGrid
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Dim configurationAppSettings As System.Configuration.AppSettingsReader = New System.Configuration.AppSettingsReader
         Me.btnFirst = New System.Windows.Forms.Button
         Me.btnPrevi = New System.Windows.Forms.Button
         Me.Panel1 = New System.Windows.Forms.Panel
@@ -252,11 +253,7 @@ Partial Class Form3
         '
         'OdbcConnection1
         '
-        Me.OdbcConnection1.ConnectionString = "PageTimeout=5;MaxScanRows=8;DefaultDir=D:\WorkFiles\原稿\LorbeTro\Chapter05\Sa" & _
-        "mple\Data;FILEDSN=D:\WorkFiles\原稿\LorbeTro\Chapter05\Sample\Data\DataSource.d" & _
-        "sn;DriverId=25;DBQ=D:\WorkFiles\原稿\LorbeTro\Chapter05\Sample\Data\Sample.mdb;" & _
-        "UserCommitSync=Yes;FIL=MS Access;UID=admin;Driver={Microsoft Access Driver (*.mdb)" & _
-        "};MaxBufferSize=2048;Threads=3;SafeTransactions=0"
+        Me.OdbcConnection1.ConnectionString = CType(configurationAppSettings.GetValue("OdbcConnection1.ConnectionString", GetType(System.String)), String)
         '
         'OdbcInsertCommand1
         '
