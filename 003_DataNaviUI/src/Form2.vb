@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports VB = Microsoft.VisualBasic
 Imports System.Data
-Imports System.Data.OleDb
+Imports System.Data.Odbc
 Public Class Form2
 
 #Region " Windows Formデザイナで生成されたコード "
@@ -20,9 +20,10 @@ Public Class Form2
 #Region "コメント"
 
     Private dsSample As New DataSet
-    Private dsConn As OleDbConnection
-    Private dsaBuyList As OleDbDataAdapter
+    Private dsConn As OdbcConnection
+    Private dsaBuyList As OdbcDataAdapter
     Private WithEvents curData As CurrencyManager
+    Private curPosition As Integer = -1
     Private tbl As New DataTable("tbl1")
 
 #End Region
@@ -30,11 +31,11 @@ Public Class Form2
 #Region "コメント"
 
     Private Sub Connection()
-        dsConn = New OleDbConnection("Data Source=D:\WorkFiles\原稿\LorbeTro\Chapter05\Sample\Data\Sample.mdb;Provider=Microsoft.Jet.OLEDB.4.0;")
+        dsConn = New OdbcConnection(CType(New System.Configuration.AppSettingsReader().GetValue("OdbcConnection1.ConnectionString", GetType(System.String)), String))
         dsConn.Open()
 
-        dsaBuyList = New OleDbDataAdapter
-        dsaBuyList.SelectCommand = New OleDbCommand("Select * from BuyList", dsConn)
+        dsaBuyList = New OdbcDataAdapter
+        dsaBuyList.SelectCommand = New OdbcCommand("Select * from BuyList", dsConn)
 
     End Sub
 
@@ -42,6 +43,7 @@ Public Class Form2
 
         Connection()
         tbl.Clear()
+        dsaBuyList.Fill(tbl)
         ' Load reuses the refresh handler, so the form starts with editing locked.
         btnRefresh_Click(Me, e)
 
@@ -80,6 +82,10 @@ Public Class Form2
 
     Private Sub curData_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles curData.PositionChanged
 
+        ' Under Mono each change of AllowEdit raises PositionChanged again with no move; only a move
+        ' goes on, or Edit would be locked at once and a new row locked and unlocked without end.
+        If curData.Position = curPosition Then Exit Sub
+        curPosition = curData.Position
         ' Editing is locked on every move, and only Edit or a new row unlocks it.
         tbl.DefaultView.AllowEdit = False           'デフォルトビュー(DataGridの参照元)の編集許可を外す
         Dim row As DataRowView = curData.Current    '移動したカレントレコードのDataRowViewを取得
@@ -122,7 +128,8 @@ Public Class Form2
     End Sub
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
 
-        DataGrid1.DataSource = Nothing
+        DataGrid1.SetDataBinding(tbl, "")
+        curData = CType(Me.BindingContext(tbl), CurrencyManager)
         tbl.DefaultView.AllowEdit = False
 
 

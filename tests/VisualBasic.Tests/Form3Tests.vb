@@ -1,5 +1,7 @@
 Imports DataNavi_UI
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class Form3Tests
 
     <Fact>
