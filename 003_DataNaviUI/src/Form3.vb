@@ -10,7 +10,7 @@ Public Class Form3
         OdbcDataAdapter2.Fill(Me.DataSet1.Tables(1))
         ' Tables are filled by index, so each adapter must match its table's place in DataSet1.
         OdbcDataAdapter1.Fill(Me.DataSet1.Tables(0))
-        DataGrid1.DataSource = DataNavigater1.DataSource
+        DataGrid1.SetDataBinding(DataNavigater1.DataSource, DataGrid1.DataMember)
         Me.BindingContext = DataNavigater1.BindingContext
     End Sub
 
@@ -41,6 +41,7 @@ Public Class Form3
     End Sub
 
     Private Sub curData_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles curData.PositionChanged
+        txtRowInfo.Text = String.Format("{0}/{1}", curData.Position + 1, curData.Count)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
@@ -48,6 +49,7 @@ Public Class Form3
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
+        CType(curData.Current, DataRowView).BeginEdit()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
@@ -58,9 +60,10 @@ Public Class Form3
     End Sub
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
-        ' The manager is looked up by the grid's data source alone, without its data member,
-        ' through the context taken from DataNavigater1.
-        curData = CType(Me.BindingContext(DataGrid1.DataSource), CurrencyManager)
+        ' The manager is looked up by the grid's data source and data member, the 購入リスト rows that
+        ' DataGrid1 shows, through the grid's own context: the one taken from DataNavigater1, or
+        ' under Mono the form's first one, which the grid keeps.
+        curData = CType(DataGrid1.BindingContext(DataGrid1.DataSource, DataGrid1.DataMember), CurrencyManager)
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
@@ -68,5 +71,6 @@ Public Class Form3
     End Sub
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
+        curData.EndCurrentEdit()
     End Sub
 End Class
