@@ -16,7 +16,7 @@ Public Class Form3Tests
     End Function
 
     ' DataNavigater's buttons are DrawButtons, plain Controls with no PerformClick.
-    Friend Shared Sub Click(ByVal c As Control)
+    Private Shared Sub Click(ByVal c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
     End Sub
 
