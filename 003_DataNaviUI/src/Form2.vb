@@ -31,7 +31,7 @@ Public Class Form2
 #Region "コメント"
 
     Private Sub Connection()
-        dsConn = New OdbcConnection(CType(New System.Configuration.AppSettingsReader().GetValue("OdbcConnection1.ConnectionString", GetType(System.String)), String))
+        dsConn = New OdbcConnection(OdbcConnection1.ConnectionString)
         dsConn.Open()
 
         dsaBuyList = New OdbcDataAdapter
