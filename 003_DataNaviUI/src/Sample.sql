@@ -39,10 +39,8 @@ INSERT INTO 購入リスト (商品コード, 商品名, 単価, 数量, 購入�
   ('A002', 'みかん', 80, 20, '山田商店', '2004-04-02'),
   ('A003', 'ぶどう', 300, 5, '青果市場', '2004-04-05');
 
-INSERT INTO BuyList VALUES
-  ('A001', 'りんご', 120, 10, '青果市場', '2004-04-01'),
-  ('A002', 'みかん', 80, 20, '山田商店', '2004-04-02'),
-  ('A003', 'ぶどう', 300, 5, '青果市場', '2004-04-05');
+INSERT INTO BuyList
+  SELECT 商品コード, 商品名, 単価, 数量, 購入先名, 購入日 FROM 購入リスト ORDER BY ID;
 
 CREATE USER IF NOT EXISTS 'datanavi'@'localhost' IDENTIFIED BY 'datanavi';
 GRANT ALL PRIVILEGES ON Sample.* TO 'datanavi'@'localhost';
