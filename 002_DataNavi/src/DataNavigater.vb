@@ -16,8 +16,8 @@ Public Class DataNavigater
     End Sub
 
     ''' <summary>
-    ''' WithEvents is needed for mCurrent_PositionChanged. Assigning Current directly does not
-    ''' refresh the label.
+    ''' WithEvents is needed for mCurrent_PositionChanged. Assigning Current also refreshes the
+    ''' label.
     ''' </summary>
     Private WithEvents mCurrent As System.Windows.Forms.CurrencyManager
     Property Current() As CurrencyManager
@@ -26,6 +26,7 @@ Public Class DataNavigater
     End Get
     Set(ByVal Value As CurrencyManager)
         mCurrent = Value
+        SetRecordNo()
     End Set
     End Property
 

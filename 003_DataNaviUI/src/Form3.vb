@@ -12,6 +12,7 @@ Public Class Form3
         OdbcDataAdapter1.Fill(Me.DataSet1.Tables(0))
         DataGrid1.SetDataBinding(DataNavigater1.DataSource, DataGrid1.DataMember)
         Me.BindingContext = DataNavigater1.BindingContext
+        DataNavigater1.Current = CType(DataGrid2.BindingContext(DataGrid2.DataSource, DataGrid2.DataMember), CurrencyManager)
     End Sub
 
     Private WithEvents curData As CurrencyManager
