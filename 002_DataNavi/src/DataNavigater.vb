@@ -39,13 +39,13 @@ Public Class DataNavigater
         Return mDataSource
     End Get
     Set(ByVal Value As Object)
-        mDataSource = Value
         ' Only Nothing, IList or IListSource is accepted; anything else throws.
         If Not (Value Is Nothing) AndAlso _
         (Not TypeOf Value Is IList) AndAlso _
         (Not TypeOf Value Is IListSource) Then
             Throw New Exception("データがコントロールにBinding出来ませんでした")
         End If
+        mDataSource = Value
 
 
         ' mDataSource already holds Value here, so this branch runs for every non-null value.
@@ -56,7 +56,7 @@ Public Class DataNavigater
                     mCurrent = CType(Me.BindingContext(DataSource), CurrencyManager)
                 ElseIf TypeOf DataSource Is DataView Then
                     mCurrent = CType(Me.BindingContext(DataSource), CurrencyManager)
-                ElseIf DataSource.GetType.BaseType Is GetType(DataSet) Then
+                ElseIf TypeOf DataSource Is DataSet Then
                     Try
                         If DataMember <> "" Then
                             mCurrent = CType(Me.BindingContext(CType(DataSource, DataSet).Tables(DataMember)), CurrencyManager)
@@ -74,6 +74,7 @@ Public Class DataNavigater
             OnDataSourceChanged(New EventArgs)
         Else
             If Value Is Nothing OrElse Value Is DBNull.Value Then
+                Current = Nothing
                 ' Clearing the source also clears DataMember, but only when it is not already
                 ' empty.
                 If Not "".Equals(DataMember) Then
@@ -108,21 +109,25 @@ Public Class DataNavigater
     Public Event DataSourceChanged(ByVal e As EventArgs)
 
     Protected Sub MoveFirst()
-        Me.mCurrent.Position = 0
+        If Not Me.mCurrent Is Nothing Then Me.mCurrent.Position = 0
     End Sub
     Protected Sub MovePrior()
-        Me.mCurrent.Position -= 1
+        If Not Me.mCurrent Is Nothing Then Me.mCurrent.Position -= 1
     End Sub
     Protected Sub MoveNext()
-        Me.mCurrent.Position += 1
+        If Not Me.mCurrent Is Nothing Then Me.mCurrent.Position += 1
     End Sub
     Protected Sub MoveLast()
         ' With no rows this sets Position to -1.
-        Me.mCurrent.Position = Me.mCurrent.Count - 1
+        If Not Me.mCurrent Is Nothing Then Me.mCurrent.Position = Me.mCurrent.Count - 1
     End Sub
     Protected Sub SetRecordNo()
         ' Shows a 1-based position over the count, so Position 0 of 5 gives "1/5". Position -1
-        ' shows 0.
+        ' shows 0, and so does a control with no manager.
+        If Me.mCurrent Is Nothing Then
+            Me.lblRecordNo.Text = "0/0"
+            Exit Sub
+        End If
         Me.lblRecordNo.Text = String.Format( _
         "{0}/{1}", IIf(Me.mCurrent.Position = -1, 0, Me.mCurrent.Position + 1), _
         IIf(Me.mCurrent.Count = -1, 0, Me.mCurrent.Count))
@@ -137,6 +142,9 @@ Public Class DataNavigater
     End Sub
     Protected Sub OnDataMemberChanged(ByVal e As EventArgs)
         If Not Me.DataSource Is Nothing Then
+            If TypeOf DataSource Is DataSet AndAlso DataMember <> "" Then
+                mCurrent = CType(Me.BindingContext(CType(DataSource, DataSet).Tables(DataMember)), CurrencyManager)
+            End If
             SetRecordNo()
         End If
         RaiseEvent DataMemberChanged(e)
@@ -146,10 +154,11 @@ Public Class DataNavigater
 
     ' Change events
     Private Sub mCurrent_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mCurrent.PositionChanged
-        ' Expects rows to be DataRowView. A row that has been added but not yet committed shows
-        ' "Add..." instead of a number.
-        Dim dr As DataRowView = CType(Me.mCurrent.Current, DataRowView)
-        If dr.Row.RowState = DataRowState.Added Then
+        ' A DataRowView row that has been added but not yet committed shows "Add..." instead of
+        ' a number.
+        Dim dr As DataRowView = Nothing
+        If Me.mCurrent.Position <> -1 Then dr = TryCast(Me.mCurrent.Current, DataRowView)
+        If Not dr Is Nothing AndAlso dr.Row.RowState = DataRowState.Added Then
             Me.lblRecordNo.Text = "Add..."
         Else
             SetRecordNo()

@@ -95,9 +95,7 @@ Public Class Form2
             txtRowInfo.Text = "Add..."
             tbl.DefaultView(curData.Position).DataView.AllowEdit = True
         Else
-            ' Indexing tbl.Rows by the view position relies on the view order matching the table
-            ' order.
-            tbl.Rows(curData.Position).EndEdit()
+            row.Row.EndEdit()
             txtRowInfo.Text = String.Format("{0}/{1}", curData.Position + 1, curData.Count)
         End If
 
@@ -140,12 +138,13 @@ Public Class Form2
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
-        ' A position equal to Rows.Count points past the last stored row, at the row still being
-        ' added. For example, with 5 rows, position 5 is the new row.
-        If tbl.Rows.Count = curData.Position Then
+        ' The row still being added stays Detached until its edit ends, so only its edit is
+        ' cancelled; any other row rejects its own changes.
+        Dim row As DataRowView = curData.Current
+        If row.Row.RowState = DataRowState.Detached Then
             curData.CancelCurrentEdit()
         Else
-            tbl.Rows(curData.Position).RejectChanges()
+            row.Row.RejectChanges()
         End If
 
         curData.Refresh()
@@ -154,10 +153,12 @@ Public Class Form2
 
     Private Sub btnCommit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCommit.Click
 
-        tbl.Rows(curData.Position).EndEdit()
+        ' Ending the edit of the row still being added puts it into tbl.
+        Dim row As DataRowView = curData.Current
+        row.EndEdit()
         ' AcceptChanges marks the row unchanged in memory only. Nothing is written to the database
         ' here.
-        tbl.Rows(curData.Position).AcceptChanges()
+        row.Row.AcceptChanges()
 
     End Sub
     Private Sub Form2_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

@@ -68,6 +68,7 @@ Public Class Form3
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        curData.CancelCurrentEdit()
         curData.Refresh()
     End Sub
 

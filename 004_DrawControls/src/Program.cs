@@ -297,8 +297,8 @@ namespace DrawControls
 		protected override void OnPaint(PaintEventArgs e)
 		{
 			base.OnPaint(e);
-			// Starting at 1 with size Width-1 leaves the right and bottom pixel row of the frame
-			// outside the client area.
+			// Starting at 1 with size Width-1 ends at the client area's right and bottom edge, so
+			// the frame is drawn whole, one pixel in from the top and left.
 			Rectangle r = new Rectangle(1, 1, this.Width - 1, this.Height - 1);
 			SolidBrush vbuttonback = new SolidBrush(BackColor);
 			SolidBrush br = new SolidBrush(ForeColor);

@@ -34,7 +34,7 @@ Public Class DataNavigaterTests
     End Function
 
     <Fact>
-    Public Sub BindsADataTableADataViewAndATypedDataSetWithADataMember()
+    Public Sub BindsADataTableADataViewAndADataSetWithADataMember()
         Dim nav As New DataNavigater
         Dim tbl As DataTable = Goods("A001", "A002", "A003")
         nav.DataSource = tbl
@@ -52,6 +52,15 @@ Public Class DataNavigaterTests
         nav.DataSource = ds
         Assert.Same(nav.BindingContext(ds.Tables("商品")), nav.Current)
         Assert.Equal(1, nav.Current.Count)
+
+        Dim plain As New DataSet
+        plain.Tables.Add(Goods("A001", "A002"))
+        nav.DataSource = plain
+        Assert.Same(nav.BindingContext(plain.Tables("商品")), nav.Current)
+
+        nav.DataSource = ds
+        nav.DataMember = "購入リスト"
+        Assert.Same(nav.BindingContext(ds.Tables("購入リスト")), nav.Current)
     End Sub
 
     <Fact>
@@ -96,6 +105,22 @@ Public Class DataNavigaterTests
         tbl.Rows.Add("A002")
         nav.Go("Last")
         Assert.Equal("Add...", nav.RecordNo)
+        tbl.RejectChanges()
+        tbl.Rows(0).Delete()
+        Assert.Equal("0/0", nav.RecordNo)
+
+        Dim codes As New ArrayList(New String() {"A001", "A002"})
+        nav.Current = CType(nav.BindingContext(codes), CurrencyManager)
+        nav.Go("Next")
+        Assert.Equal("2/2", nav.RecordNo)
+    End Sub
+
+    <Fact>
+    Public Sub WithNoManagerTheButtonsDoNothingAndTheLabelShowsNone()
+        Dim nav As New Navigater
+        nav.Go("Next")
+        nav.DataSource = New ArrayList
+        Assert.Equal("0/0", nav.RecordNo)
     End Sub
 
     <Fact>

@@ -116,6 +116,34 @@ Public Class Form2Tests
     End Sub
 
     <Fact>
+    Public Sub CommitAddsTheRowBeingAdded()
+        Using f As Form2 = Open()
+            f.btnAdd.PerformClick()
+            CurrentRow(f)("商品コード") = "A004"
+            f.btnCommit.PerformClick()
+            Assert.Equal("A004", Tbl(f).Rows(3)("商品コード"))
+            Assert.Equal(DataRowState.Unchanged, Tbl(f).Rows(3).RowState)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelAndCommitActOnTheCurrentRowAfterADeletion()
+        Using f As Form2 = Open()
+            f.btnDelete.PerformClick()
+            f.btnEdit.PerformClick()
+            CurrentRow(f)("商品名") = "X"
+            f.btnCancel.PerformClick()
+            Assert.Equal("みかん", Tbl(f).Rows(1)("商品名"))
+            Assert.Equal(2, Tbl(f).DefaultView.Count)
+            f.btnEdit.PerformClick()
+            CurrentRow(f)("商品名") = "Y"
+            f.btnCommit.PerformClick()
+            Assert.Equal(DataRowState.Unchanged, Tbl(f).Rows(1).RowState)
+            Assert.Equal(DataRowState.Deleted, Tbl(f).Rows(0).RowState)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RefreshDiscardsEveryChangeSinceTheLastAcceptAndLocksEditing()
         Using f As Form2 = Open()
             f.btnDelete.PerformClick()

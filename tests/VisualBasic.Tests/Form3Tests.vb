@@ -110,12 +110,18 @@ Public Class Form3Tests
     End Sub
 
     <Fact>
-    Public Sub CancelRefreshesThePanel()
+    Public Sub CancelCancelsTheCurrentEditAndRefreshesThePanel()
         Using f As Form3 = Open()
             f.btnLast.PerformClick()
+            f.btnEdit.PerformClick()
+            CType(Purchases(f).Current, DataRowView)("数量") = 99
             f.btnCancel.PerformClick()
+            Assert.Equal(5, f.DataSet1.Tables("購入リスト").Rows(2)("数量"))
             Assert.Equal(2, Purchases(f).Position)
             Assert.Equal("3/3", f.txtRowInfo.Text)
+            f.btnAdd.PerformClick()
+            f.btnCancel.PerformClick()
+            Assert.Equal(3, Purchases(f).Count)
         End Using
     End Sub
 
