@@ -1,5 +1,3 @@
-using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Collections;
 using System.ComponentModel;
@@ -24,9 +22,9 @@ namespace DataNavi_UI
         public BuyList()
         {
             this.InitClass();
-            CollectionChangeEventHandler schemaChangedHandler1 = new CollectionChangeEventHandler(this.SchemaChanged);
-            base.Tables.CollectionChanged += schemaChangedHandler1;
-            base.Relations.CollectionChanged += schemaChangedHandler1;
+            CollectionChangeEventHandler schemaChangedHandler = new CollectionChangeEventHandler(this.SchemaChanged);
+            base.Tables.CollectionChanged += schemaChangedHandler;
+            base.Relations.CollectionChanged += schemaChangedHandler;
         }
 
         /// <summary>
@@ -214,11 +212,11 @@ namespace DataNavi_UI
                 {
                     this.CaseSensitive = table.CaseSensitive;
                 }
-                if ((StringType.StrCmp(table.Locale.ToString(), table.DataSet.Locale.ToString(), false) != 0))
+                if ((table.Locale.ToString() != table.DataSet.Locale.ToString()))
                 {
                     this.Locale = table.Locale;
                 }
-                if ((StringType.StrCmp(table.Namespace, table.DataSet.Namespace, false) != 0))
+                if ((table.Namespace != table.DataSet.Namespace))
                 {
                     this.Namespace = table.Namespace;
                 }
@@ -454,10 +452,9 @@ namespace DataNavi_UI
             protected override void OnRowChanged(DataRowChangeEventArgs e)
             {
                 base.OnRowChanged(e);
-                // The doubled null test is the same check twice; it only guards the call, so the
-                // event fires only when at least one handler is subscribed, and fires after the
-                // base DataTable event has run.
-                if ((this.購入RowChangedEvent != null || this.購入RowChangedEvent != null))
+                // The null test guards the call, so the event fires only when at least one handler
+                // is subscribed, and fires after the base DataTable event has run.
+                if ((this.購入RowChangedEvent != null))
                 {
                     this.購入RowChangedEvent(this, new 購入RowChangeEvent(((購入Row)(e.Row)), e.Action));
                 }
@@ -468,7 +465,7 @@ namespace DataNavi_UI
                 base.OnRowChanging(e);
                 // Runs after the base RowChanging handlers; an exception thrown by a subscriber
                 // here aborts the pending row change.
-                if ((this.購入RowChangingEvent != null || this.購入RowChangingEvent != null))
+                if ((this.購入RowChangingEvent != null))
                 {
                     this.購入RowChangingEvent(this, new 購入RowChangeEvent(((購入Row)(e.Row)), e.Action));
                 }
@@ -479,7 +476,7 @@ namespace DataNavi_UI
                 base.OnRowDeleted(e);
                 // By the time this fires the row is already in the Deleted state, so reading its
                 // typed properties would throw a DeletedRowInaccessibleException.
-                if ((this.購入RowDeletedEvent != null || this.購入RowDeletedEvent != null))
+                if ((this.購入RowDeletedEvent != null))
                 {
                     this.購入RowDeletedEvent(this, new 購入RowChangeEvent(((購入Row)(e.Row)), e.Action));
                 }
@@ -490,7 +487,7 @@ namespace DataNavi_UI
                 base.OnRowDeleting(e);
                 // Deleting subscribers see the row before it is removed; throwing here cancels the
                 // delete.
-                if ((this.購入RowDeletingEvent != null || this.購入RowDeletingEvent != null))
+                if ((this.購入RowDeletingEvent != null))
                 {
                     this.購入RowDeletingEvent(this, new 購入RowChangeEvent(((購入Row)(e.Row)), e.Action));
                 }
@@ -519,7 +516,7 @@ namespace DataNavi_UI
             {
                 get
                 {
-                    return Conversions.ToString(this[this.table購入.商品コードColumn]);
+                    return ((string)(this[this.table購入.商品コードColumn]));
                 }
                 set
                 {
@@ -531,7 +528,7 @@ namespace DataNavi_UI
             {
                 get
                 {
-                    return Conversions.ToString(this[this.table購入.商品名Column]);
+                    return ((string)(this[this.table購入.商品名Column]));
                 }
                 set
                 {
@@ -543,9 +540,9 @@ namespace DataNavi_UI
             {
                 get
                 {
-                    // Conversions.ToLong will fail if the stored value is not convertible. DBNull
-                    // cannot appear in stored rows because the column rejects it.
-                    return Conversions.ToLong(this[this.table購入.単価Column]);
+                    // The cast fails if the stored value is not a long. DBNull cannot appear in
+                    // stored rows because the column rejects it.
+                    return ((long)(this[this.table購入.単価Column]));
                 }
                 set
                 {
@@ -557,7 +554,7 @@ namespace DataNavi_UI
             {
                 get
                 {
-                    return Conversions.ToLong(this[this.table購入.数量Column]);
+                    return ((long)(this[this.table購入.数量Column]));
                 }
                 set
                 {
@@ -569,7 +566,7 @@ namespace DataNavi_UI
             {
                 get
                 {
-                    return Conversions.ToString(this[this.table購入.購入先名Column]);
+                    return ((string)(this[this.table購入.購入先名Column]));
                 }
                 set
                 {
@@ -583,7 +580,7 @@ namespace DataNavi_UI
                 {
                     // Returns the stored DateTime as is; the ja-JP locale affects only
                     // culture-sensitive operations on the table.
-                    return Conversions.ToDate(this[this.table購入.購入日Column]);
+                    return ((System.DateTime)(this[this.table購入.購入日Column]));
                 }
                 set
                 {
