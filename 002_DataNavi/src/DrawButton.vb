@@ -40,18 +40,18 @@ Public Class DrawButton
         Return mMutilLineText
     End Get
     Set(ByVal Value As String())
-        Dim Max As String
+        Dim joined As String
         ' With MultiLine on, the entries are joined into Text with a CRLF after each one, so
         ' {"A","B"} becomes "A" CRLF "B" CRLF. Otherwise the array is only stored and Text stays
         ' as it is.
         mMutilLineText = Value
         If mMultiLine = False OrElse mMutilLineText Is Nothing Then
         Else
-            Dim j As String
-            For Each j In mMutilLineText
-                Max = Max + j & vbCrLf
+            Dim line As String
+            For Each line In mMutilLineText
+                joined = joined + line & vbCrLf
             Next
-            Text = Max
+            Text = joined
         End If
     End Set
     End Property
@@ -94,10 +94,8 @@ Public Class DrawButton
 
         Dim BtnMrkRec As System.Drawing.Rectangle = _
         New System.Drawing.Rectangle(1, 1, Width - 1, Height - 1)
-        Dim sb As New System.Drawing.SolidBrush(BackColor)
         Dim sbTxt As New System.Drawing.SolidBrush(ForeColor)
-        Dim r4Clienrt As Rectangle = New Rectangle(0, 0, Width, Height)
-        Dim t As RectangleF = New RectangleF(0, 0, r4Clienrt.Width, r4Clienrt.Height)
+        Dim t As RectangleF = New RectangleF(0, 0, Width, Height)
 
         Dim sf As New StringFormat
 
@@ -150,15 +148,9 @@ Public Class DrawButton
             e.Graphics.DrawString(Me.Text, Me.Font, sbTxt, t, sf)
         End If
 
-        ' The brushes and format are created on every paint, so they are released here each time.
+        ' The brush and format are created on every paint, so they are released here each time.
         sbTxt.Dispose()
-        sb.Dispose()
         sf.Dispose()
-
-
-        r4Clienrt = Nothing
-        t = Nothing
-        BtnMrkRec = Nothing
 
     End Sub
 

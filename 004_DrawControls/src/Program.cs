@@ -112,10 +112,9 @@ namespace DrawControls
 			base.OnPaint(e);
 			SolidBrush br;
 			br = new SolidBrush(ForeColor);
-			Rectangle Rec = new Rectangle(0, 0, Width, Height);
 			// The layout box starts at DrawPoint but keeps the full control size, so a nonzero
 			// DrawPoint pushes part of the box past the right or bottom edge.
-			RectangleF R = new RectangleF(mDrawPoint.X, mDrawPoint.Y, Rec.Width, Rec.Height);
+			RectangleF R = new RectangleF(mDrawPoint.X, mDrawPoint.Y, Width, Height);
 			StringFormat f = new StringFormat();
 			// A value of zero or less keeps the default tab stops; a positive value sets one
 			// repeating interval from the start of the line.
@@ -300,10 +299,8 @@ namespace DrawControls
 			// Starting at 1 with size Width-1 ends at the client area's right and bottom edge, so
 			// the frame is drawn whole, one pixel in from the top and left.
 			Rectangle r = new Rectangle(1, 1, this.Width - 1, this.Height - 1);
-			SolidBrush vbuttonback = new SolidBrush(BackColor);
 			SolidBrush br = new SolidBrush(ForeColor);
-			Rectangle Rec = new Rectangle(0, 0, Width, Height);
-			RectangleF R = new RectangleF(0, 0, Rec.Width, Rec.Height);
+			RectangleF R = new RectangleF(0, 0, Width, Height);
 			StringFormat f = new StringFormat();
 
 			// The mouse press overrides MyButtonState, so the button shows as pushed only while
@@ -366,7 +363,6 @@ namespace DrawControls
 				e.Graphics.DrawString(Text, Font, br, R, f);
 			}
 			br.Dispose();
-			vbuttonback.Dispose();
 			f.Dispose();
 		}
 
